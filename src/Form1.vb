@@ -44,7 +44,7 @@ Public Class Form1
             Try
                 ' BaseDirectory ends with a separator, so the jar name is appended directly; the
                 ' folder goes last.
-                System.Diagnostics.Process.Start("java", op & """" & filepath & "TK-CAM2.jar"" " & Memo & " """ & filepath & "")
+                System.Diagnostics.Process.Start("java", op & """" & filepath & "TK-CAM2.jar"" " & Memo & " """ & filepath & """")
             Catch exp As Exception
                 MsgBox(exp.Message)
                 MsgBox("java.exeのパスが設定されていませんシステムに登録してください")
