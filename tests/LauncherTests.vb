@@ -15,12 +15,12 @@ Public Class LauncherTests
     ' Waits for a window whose name matches and which is not the one given, then gives it a second.
     Private Shared Function WaitForWindow(name As String, Optional other As String = "") As String
         Dim deadline = DateTime.Now.AddSeconds(60)
-        Dim found = Xdotool("search --name " & name)
-        Do While found = "" OrElse found = other
+        Dim found As String
+        Do
             Assert.True(DateTime.Now < deadline, "no window " & name)
             Thread.Sleep(250)
             found = Xdotool("search --name " & name)
-        Loop
+        Loop While found = "" OrElse found = other
         Thread.Sleep(1000)
         Return found
     End Function
