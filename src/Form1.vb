@@ -15,13 +15,13 @@ Public Class Form1
     ''' Starts Java once and then ends the process with End, so the form is never shown.
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim filepath As String
+        Dim folder As String
         Dim Memo As String
-        filepath = System.AppDomain.CurrentDomain.BaseDirectory
-        Dim str As String = ""
-        str = InputBox("1024MB→0　512MB→1 256M→2　128MB→3　64MB→4", "最大メモリー設定 物理メモリより小さい値を入力", "3")
+        folder = System.AppDomain.CurrentDomain.BaseDirectory
+        Dim answer As String = ""
+        answer = InputBox("1024MB→0　512MB→1 256M→2　128MB→3　64MB→4", "最大メモリー設定 物理メモリより小さい値を入力", "3")
         Dim op As String
-        Select Case str
+        Select Case answer
             Case 0
                 ' Each choice sets the young generation to half the maximum heap, e.g. 512m of
                 ' 1024m.
@@ -44,7 +44,7 @@ Public Class Form1
             Try
                 ' BaseDirectory ends with a separator, so the jar name is appended directly; the
                 ' folder goes last.
-                System.Diagnostics.Process.Start("java", op & """" & filepath & "TK-CAM2.jar"" " & Memo & " """ & filepath & """")
+                System.Diagnostics.Process.Start("java", op & """" & folder & "TK-CAM2.jar"" " & Memo & " """ & folder & """")
             Catch exp As Exception
                 MsgBox(exp.Message)
                 MsgBox("java.exeのパスが設定されていませんシステムに登録してください")
