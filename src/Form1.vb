@@ -16,7 +16,6 @@ Public Class Form1
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim folder As String
-        Dim Memo As String
         folder = System.AppDomain.CurrentDomain.BaseDirectory
         Dim answer As String = ""
         answer = InputBox("1024MB→0　512MB→1 256M→2　128MB→3　64MB→4", "最大メモリー設定 物理メモリより小さい値を入力", "3")
@@ -40,11 +39,10 @@ Public Class Form1
         End Select
 
         If Len(VB.Command) > 0 Then
-            Memo = VB.Command
             Try
                 ' BaseDirectory ends with a separator, so the jar name is appended directly; the
                 ' folder goes last.
-                System.Diagnostics.Process.Start("java", op & """" & folder & "TK-CAM2.jar"" " & Memo & " """ & folder & """")
+                System.Diagnostics.Process.Start("java", op & """" & folder & "TK-CAM2.jar"" " & VB.Command & " """ & folder & """")
             Catch exp As Exception
                 MsgBox(exp.Message)
                 MsgBox("java.exeのパスが設定されていませんシステムに登録してください")
